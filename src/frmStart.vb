@@ -18,8 +18,11 @@ Public Class frmStart
         Dim myCredentials As New NetworkCredential("<USERNAME>", "<PASSWORD>")
         wc.Credentials = myCredentials
         Dim str As String = ""
-        str = wc.DownloadString("http://updates.example/AUpdates/MeinTES/Install/Version.txt")
-        rVal = "Install Version " & str
+        Try
+            str = wc.DownloadString("http://updates.example/AUpdates/MeinTES/Install/Version.txt")
+            rVal = "Install Version " & str
+        Catch ex As WebException
+        End Try
 
         Return rVal
     End Function
@@ -73,7 +76,7 @@ Public Class frmStart
             hwRes = hwRq.GetResponse()
 
             'Downloadbar mit maximum wert initialisieren
-            Me.ProgressBarDownload.Maximum = hwRes.ContentLength
+            If hwRes.ContentLength >= 0 Then Me.ProgressBarDownload.Maximum = hwRes.ContentLength
             'neue Writer und Reader initialisieren
             fs = New FileStream(strFolder & "\" & strFile, FileMode.Create)
             brStream = New BinaryReader(hwRes.GetResponseStream())
@@ -86,7 +89,7 @@ Public Class frmStart
                 'Aus Buffer in Datei schreiben
                 bwStream.Write(bBuffer, 0, iReadCount)
                 'Value der Downloadbar erhöhen
-                Me.ProgressBarDownload.Value += iReadCount
+                Me.ProgressBarDownload.Value = Math.Min(Me.ProgressBarDownload.Value + iReadCount, Me.ProgressBarDownload.Maximum)
                 Me.lblINstallStatus.Text = "Installiere ....... "
                 Me.ProgressBarDownload.Update()
                 Application.DoEvents()
@@ -102,6 +105,8 @@ Public Class frmStart
             'File entpacken
             Call ZipEntpacken(strFolder & "\" & strFile)
         Catch e As Exception
+            If fs IsNot Nothing Then fs.Close()
+            If hwRes IsNot Nothing Then hwRes.Close()
             MessageBox.Show("Fehler: " + vbNewLine + e.Message + vbNewLine + vbNewLine + " - " + Me.txtUrl.Text, "Update",
                 MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try

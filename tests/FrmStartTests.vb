@@ -60,6 +60,23 @@ Public Class FrmStartTests
     End Sub
 
     <Fact>
+    Public Sub OhneVerbindungOeffnetSichDasFensterUndMeldetDenFehler()
+        Dim proxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Dim version As String = Nothing
+        Try
+            Dim boxen = Ausfuehren(DialogResult.OK, Sub(form)
+                                                        version = form.Controls("lblVersion").Text
+                                                        form.Close()
+                                                    End Sub)
+            Assert.StartsWith("Update: Fehler:", Assert.Single(boxen))
+            Assert.Equal("", version)
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub InstalliertDasPaketUndLegtDieVerknuepfungAn()
         Bereitstellen("Alt.txt")
         Ausfuehren(DialogResult.No)
