@@ -134,12 +134,8 @@ Public Class frmStart
             Dim rInstallProjekt As String = Application.StartupPath
 
 
-            Dim __Zip As String
-            Dim __Zielordner As String
-            __Zip = sZipDateiName
-            __Zielordner = "c:\MeinTES"
             ' File Entpacken
-            System.IO.Compression.ZipFile.ExtractToDirectory(__Zip, __Zielordner)
+            System.IO.Compression.ZipFile.ExtractToDirectory(sZipDateiName, "c:\MeinTES")
 
             ' Desktop Link erzeugen
             MakeShortcut("c:\MeinTES\MeinTES.exe", My.Computer.FileSystem.SpecialDirectories.Desktop, "MeinTES", "C:\MeinTES")
