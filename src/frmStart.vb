@@ -36,17 +36,14 @@ Public Class frmStart
             Timer1.Enabled = False
             Dim exe As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath)
             Dim sDatei = exe
-            Dim sCleanName As String = Replace(sDatei, "_Update", "")
             sDateiName = sDatei
             txtUrl.Text = "http://www.updates.example/AUpdates/MeinTES/Install/MeinTES_Install.zip"
 
-            Dim sf As New FolderBrowserDialog()
             If txtUrl.Text.Length() = 0 Then
                 Return
             End If
             Dim sFiles As String() = txtUrl.Text.Split("/")
             Dim sFileName As String = sFiles(sFiles.GetUpperBound(0))
-            Dim ausgabe As String = Application.StartupPath.ToString()
             If File.Exists(Application.StartupPath + "\" + sDateiName + ".zip") = True Then File.Delete(Application.StartupPath + "\" + sDateiName + ".zip")
             DownloadItem(txtUrl.Text, sFileName, My.Computer.FileSystem.SpecialDirectories.Temp)
 
@@ -131,7 +128,6 @@ Public Class frmStart
 
 
             Ordnerpfad = Application.StartupPath
-            Dim rInstallProjekt As String = Application.StartupPath
 
 
             ' File Entpacken
