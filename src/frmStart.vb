@@ -34,9 +34,7 @@ Public Class frmStart
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Try
             Timer1.Enabled = False
-            Dim exe As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath)
-            Dim sDatei = exe
-            sDateiName = sDatei
+            sDateiName = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath)
             txtUrl.Text = "http://www.updates.example/AUpdates/MeinTES/Install/MeinTES_Install.zip"
 
             If txtUrl.Text.Length() = 0 Then
