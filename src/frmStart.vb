@@ -7,7 +7,7 @@ Public Class frmStart
     Private ZipToUnpack As String
     Private Ordnerpfad As String
     Dim sDateiName As String
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmStart_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.lblVersion.Text = fVersion()
         Timer1.Enabled = True
