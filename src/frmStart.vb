@@ -154,22 +154,22 @@ Public Class frmStart
         Name As String, WorkDirectory As String)
         ' Get a reference to WScript, and create the shortcut
         Dim ws = CreateObject("WScript.Shell")
-        Dim ShortcutPath = ws.CreateShortcut(ShortcutFolder & "\" & Name & ".lnk")
+        Dim Shortcut = ws.CreateShortcut(ShortcutFolder & "\" & Name & ".lnk")
         Dim iconPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MeinTES.ico")
 
         ' Change various WScript.Shell object properties
-        ShortcutPath.TargetPath = File
-        ShortcutPath.WindowStyle = 1
+        Shortcut.TargetPath = File
+        Shortcut.WindowStyle = 1
         If System.IO.File.Exists(iconPath) Then
-            ShortcutPath.IconLocation = iconPath
+            Shortcut.IconLocation = iconPath
         Else
-            ShortcutPath.IconLocation = File & ",0"
+            Shortcut.IconLocation = File & ",0"
         End If
-        ShortcutPath.WorkingDirectory = WorkDirectory
+        Shortcut.WorkingDirectory = WorkDirectory
 
 
         ' Update and save changes to the file system
-        ShortcutPath.Save()
+        Shortcut.Save()
 
         Return True
     End Function
